@@ -8,6 +8,8 @@ Imports System.Collections.Specialized
 '
 Partial Public Class AspNetMaker9_Travel_System_Centralized
     Inherits System.Web.UI.Page
+    ' The signed-in state, messages and list settings live in the session
+    Implements System.Web.SessionState.IRequiresSessionState
 
     ' Constants
     Public Const EW_CHARSET As String = "utf-8"
@@ -300,6 +302,12 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
     Public Shared Function ew_CheckEmail(ByVal s As String) As Boolean
         If ew_Empty(s) Then Return True
         Return Regex.IsMatch(s.Trim(), "^[\w.%+-]+@[\w.-]+\.[A-Za-z]{2,}$")
+    End Function
+
+    ' Integer format; an empty value is left to the required check
+    Public Shared Function ew_CheckInteger(ByVal s As String) As Boolean
+        Dim i As Integer
+        Return ew_Empty(s) OrElse Integer.TryParse(s, i)
     End Function
 
     Public Shared Sub ew_SetAttr(ByVal attrs As cAttributes, ByVal pairs As String(,))
