@@ -16,6 +16,13 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             Terms = New cField(Me, "Terms", "Terms")
             m_KeyField = DictionaryID
         End Sub
+
+        ' Filter of the master CompanyTerms record kept in the session; its rows here match the same text
+        Public ReadOnly Property MasterFilter As String
+            Get
+                Return "[CompanyTermsID] = " & ew_ConvertToInt(CompanyTermsID.SessionValue)
+            End Get
+        End Property
     End Class
 
 End Class
