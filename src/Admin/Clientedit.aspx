@@ -2,6 +2,7 @@
 <asp:Content ID="Content" ContentPlaceHolderID="Content" Runat="Server">
 <script language="JavaScript" type="text/javascript">
 <!--
+var Client_edit = new ew_Page("Client_edit");
 function Client_edit_Validate(fobj) {
 	if (ewForms) {
 		var infix = "";
@@ -56,7 +57,7 @@ var CurrentForm = Client_edit;
 <% Client_edit.ShowMessage()%>
 <!-- Content container -->
 <div id="ewContentContainer">
-<form name="fClientedit" id="fClientedit" action="<%= ew_CurrentPage() %>" method="post" onsubmit="return Client_edit_Validate(this);">
+<form name="fClientedit" id="fClientedit" action="<%= ew_CurrentPage() %>" method="post" onsubmit="return Client_edit_Validate.call(Client_edit, this);">
 <!-- Fields to prevent google autofill -->
 <input type='text' style="display:none">
 <input type='password' style="display:none">
@@ -64,6 +65,7 @@ var CurrentForm = Client_edit;
 <p class="aspnetmaker">Overwrite Default Text Below the Page Name</p>
 -->
 <input type="hidden" name="t" value="Client" id="t" />
+<input type="hidden" name="a_edit" id="a_edit" value="U" />
 <table cellspacing="0" class="ewGrid"><tr><td><table id="tblClient" class="table table-bordered table-striped">
 <% If Client.RegisteredFromApplicationID.Visible Then ' RegisteredFromApplicationID %>
 	<tr id="r_RegisteredFromApplicationID"<%= CType(Client, cTable).RowAttributes %>>

@@ -1,8 +1,10 @@
-<%@ Page ClassName="Currencyedit" Language="vb" MasterPageFile="masterpage.master" AutoEventWireup="false" CodeFile="Currencyedit.aspx.vb" Inherits="Currencyedit" CodePage="65001" %>
+<%@ Page ClassName="Currencyedit" Language="vb" MasterPageFile="masterpage.master" CodeFile="Currencyedit.aspx.vb" Inherits="Currencyedit" CodePage="65001" %>
 <asp:Content ID="Content" ContentPlaceHolderID="Content" Runat="Server">
 <script type="text/javascript">
 <!--
+var Currency_edit = new ew_Page("Currency_edit");
 var fCurrencyedit = new ew_Form("fCurrencyedit");
+function fCurrencyedit_Validate(fobj) { return Currency_edit.Form_CustomValidate(fobj); }
 Currency_edit.ValidateRequired = true; // uses JavaScript validation
 //-->
 </script>
