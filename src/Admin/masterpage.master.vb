@@ -1,0 +1,4 @@
+Partial Public Class masterpage
+    Inherits System.Web.UI.MasterPage
+
+End Class
