@@ -40,7 +40,7 @@ Public Class CompanyTermsDictionaryTests
         Dim before = RowCount(html)
         Dim tag = Guid.NewGuid().ToString("N")
         Dim fields = {"a_list", "gridinsert", "key_count", "3"}.Concat(AddedRow(1, "2", "2", "Arabic " & tag)).Concat(AddedRow(2, "2", "3", "French " & tag)).Concat(AddedRow(3, "2", "", "")).ToArray()
-        Dim r = s.Post(List, fields)
+        Dim r = s.Post(List & "?a=gridadd", fields) ' the grid form posts back to the URL it was opened with
         Assert.Equal(HttpStatusCode.Found, r.StatusCode)
         html = Site.Text(s.Get(List))
         Assert.Contains("Insert succeeded", html)
@@ -55,7 +55,7 @@ Public Class CompanyTermsDictionaryTests
         Dim s = UnderMaster(1, html)
         Assert.Contains("<input type=""hidden"" name=""x3_DictionaryID"" id=""x3_DictionaryID"" value=""3"" />", Site.Text(s.Get(List & "?a=gridedit")))
         Dim tag = Guid.NewGuid().ToString("N")
-        Dim r = s.Post(List, "a_list", "gridupdate", "key_count", "1", "x1_DictionaryID", "3", "x1_CompanyTermsID", "1", "x1_LanguageID", "3", "x1_Terms", "Changed " & tag)
+        Dim r = s.Post(List & "?a=gridedit", "a_list", "gridupdate", "key_count", "1", "x1_DictionaryID", "3", "x1_CompanyTermsID", "1", "x1_LanguageID", "3", "x1_Terms", "Changed " & tag)
         Assert.Equal(HttpStatusCode.Found, r.StatusCode)
         html = Site.Text(s.Get(List))
         Assert.Contains("Update succeeded", html)

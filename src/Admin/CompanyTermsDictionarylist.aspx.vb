@@ -334,15 +334,10 @@ Partial Public Class CompanyTermsDictionarylist
                 ' Reset command
                 ResetCmd()
 
-                ' Grid mode from the query string: a=gridadd, a=gridedit; a=cancel leaves it
-                If ew_Get("a") <> "" Then
-                    CompanyTermsDictionary.CurrentAction = ew_Get("a")
-                    If CompanyTermsDictionary.CurrentAction = "gridadd" AndAlso Not Security.CanAdd Then CompanyTermsDictionary.CurrentAction = ""
-                    If CompanyTermsDictionary.CurrentAction = "gridedit" AndAlso Not Security.CanEdit Then CompanyTermsDictionary.CurrentAction = ""
-                    If CompanyTermsDictionary.CurrentAction = "cancel" Then CompanyTermsDictionary.CurrentAction = ""
-                ElseIf ObjForm.GetValue("a_list") <> "" Then
+                ' A posted grid (a_list = gridinsert or gridupdate) comes first: its form posts to the
+                ' page's own URL, which may still hold a=gridadd or a=gridedit
+                If ObjForm.GetValue("a_list") <> "" Then
 
-                    ' Posted grid: a_list = gridinsert or gridupdate
                     Dim bInsert As Boolean = (ObjForm.GetValue("a_list") = "gridinsert")
                     CompanyTermsDictionary.CurrentAction = ObjForm.GetValue("a_list")
                     If If(bInsert, Security.CanAdd, Security.CanEdit) Then
@@ -358,6 +353,12 @@ Partial Public Class CompanyTermsDictionarylist
                     Else
                         CompanyTermsDictionary.CurrentAction = ""
                     End If
+                ElseIf ew_Get("a") <> "" Then
+                    ' Grid mode from the query string: a=gridadd, a=gridedit; a=cancel leaves it
+                    CompanyTermsDictionary.CurrentAction = ew_Get("a")
+                    If CompanyTermsDictionary.CurrentAction = "gridadd" AndAlso Not Security.CanAdd Then CompanyTermsDictionary.CurrentAction = ""
+                    If CompanyTermsDictionary.CurrentAction = "gridedit" AndAlso Not Security.CanEdit Then CompanyTermsDictionary.CurrentAction = ""
+                    If CompanyTermsDictionary.CurrentAction = "cancel" Then CompanyTermsDictionary.CurrentAction = ""
                 End If
                 If ew_NotEmpty(CompanyTermsDictionary.Export) OrElse CompanyTermsDictionary.CurrentAction = "gridadd" OrElse CompanyTermsDictionary.CurrentAction = "gridedit" Then
                     ' Hide List options
