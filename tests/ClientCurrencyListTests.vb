@@ -39,6 +39,8 @@ Public Class ClientCurrencyListTests
         Assert.Contains("Update succeeded", html)
         Assert.Equal("Omar Haddad " & tag, Site.Field(html, "x_ClientName"))
         Assert.Equal("omar." & tag & "@example.org", Site.Field(html, "x_ClientMail"))
+        Assert.Matches("name=""x_ClientCityID"">\s*<option value="""">[^<]*</option>\s*<option value=""1"" selected", html) ' the lookup marks the saved city
+        Assert.DoesNotContain("Update succeeded", Site.Text(s.Get("/Admin/Clientedit.aspx?ClientID=1"))) ' a message is shown once
     End Sub
 
     <Fact>
