@@ -341,42 +341,7 @@ Partial Public Class CompanyBranchDictionaryedit
             ' Call Row_Rendering event
             CompanyBranchDictionary.Row_Rendering()
 
-            ' -----------
-            '   View  Row
-            ' -----------
-
-            If (CompanyBranchDictionary.RowType = 1) Then ' View row
-
-                ' DictionaryID
-                CompanyBranchDictionary.DictionaryID.ViewValue = CompanyBranchDictionary.DictionaryID.CurrentValue
-                CompanyBranchDictionary.DictionaryID.ViewCustomAttributes = ""
-
-                ' BranchID
-                CompanyBranchDictionary.BranchID.ViewValue = CompanyBranchDictionary.BranchID.CurrentValue
-                CompanyBranchDictionary.BranchID.ViewCustomAttributes = ""
-
-                ' LanguageID
-                If ew_NotEmpty(CompanyBranchDictionary.LanguageID.CurrentValue) Then
-                    CompanyBranchDictionary.LanguageID.ViewValue = Conn.ExecuteScalar("SELECT [LanguageName] FROM [dbo].[Language] WHERE [LanguageID] = @p0", CompanyBranchDictionary.LanguageID.CurrentValue)
-                    If CompanyBranchDictionary.LanguageID.ViewValue Is Nothing Then CompanyBranchDictionary.LanguageID.ViewValue = CompanyBranchDictionary.LanguageID.CurrentValue
-                Else
-                    CompanyBranchDictionary.LanguageID.ViewValue = System.DBNull.Value
-                End If
-                CompanyBranchDictionary.LanguageID.ViewCustomAttributes = ""
-
-                ' zName
-                CompanyBranchDictionary.zName.ViewValue = CompanyBranchDictionary.zName.CurrentValue
-                CompanyBranchDictionary.zName.ViewCustomAttributes = ""
-
-                ' Address
-                CompanyBranchDictionary.Address.ViewValue = CompanyBranchDictionary.Address.CurrentValue
-                CompanyBranchDictionary.Address.ViewCustomAttributes = ""
-
-                ' -----------
-                '   Edit Row
-                ' -----------
-
-            ElseIf (CompanyBranchDictionary.RowType = 3) Then ' Edit row
+            If (CompanyBranchDictionary.RowType = 3) Then ' Edit row
 
                 ' DictionaryID (read-only)
                 CompanyBranchDictionary.DictionaryID.EditCustomAttributes = ""

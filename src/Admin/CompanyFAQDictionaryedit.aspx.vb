@@ -341,42 +341,7 @@ Partial Public Class CompanyFAQDictionaryedit
             ' Call Row_Rendering event
             CompanyFAQDictionary.Row_Rendering()
 
-            ' -----------
-            '   View  Row
-            ' -----------
-
-            If (CompanyFAQDictionary.RowType = 1) Then ' View row
-
-                ' DictionaryID
-                CompanyFAQDictionary.DictionaryID.ViewValue = CompanyFAQDictionary.DictionaryID.CurrentValue
-                CompanyFAQDictionary.DictionaryID.ViewCustomAttributes = ""
-
-                ' FAQID
-                CompanyFAQDictionary.FAQID.ViewValue = CompanyFAQDictionary.FAQID.CurrentValue
-                CompanyFAQDictionary.FAQID.ViewCustomAttributes = ""
-
-                ' LanguageID
-                If ew_NotEmpty(CompanyFAQDictionary.LanguageID.CurrentValue) Then
-                    CompanyFAQDictionary.LanguageID.ViewValue = Conn.ExecuteScalar("SELECT [LanguageName] FROM [dbo].[Language] WHERE [LanguageID] = @p0", CompanyFAQDictionary.LanguageID.CurrentValue)
-                    If CompanyFAQDictionary.LanguageID.ViewValue Is Nothing Then CompanyFAQDictionary.LanguageID.ViewValue = CompanyFAQDictionary.LanguageID.CurrentValue
-                Else
-                    CompanyFAQDictionary.LanguageID.ViewValue = System.DBNull.Value
-                End If
-                CompanyFAQDictionary.LanguageID.ViewCustomAttributes = ""
-
-                ' Question
-                CompanyFAQDictionary.Question.ViewValue = CompanyFAQDictionary.Question.CurrentValue
-                CompanyFAQDictionary.Question.ViewCustomAttributes = ""
-
-                ' Answer
-                CompanyFAQDictionary.Answer.ViewValue = CompanyFAQDictionary.Answer.CurrentValue
-                CompanyFAQDictionary.Answer.ViewCustomAttributes = ""
-
-                ' -----------
-                '   Edit Row
-                ' -----------
-
-            ElseIf (CompanyFAQDictionary.RowType = 3) Then ' Edit row
+            If (CompanyFAQDictionary.RowType = 3) Then ' Edit row
 
                 ' LanguageID
                 CompanyFAQDictionary.LanguageID.EditCustomAttributes = ""
