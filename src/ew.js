@@ -1,7 +1,7 @@
 // Client script of the site: the functions and objects the pages' inline scripts call.
 
 var ewForms = {};
-var _width_multiplier = 1, _height_multiplier = 1;
+var _width_multiplier = 9, _height_multiplier = 30; // rich-text editor pixels per textarea column and row
 
 // Grid template rows stay hidden; highlighted and selected rows show their class.
 (function () {
@@ -51,10 +51,6 @@ function ew_OnError(page, elm, msg) {
 function ew_CheckEmail(value) {
 	value = value.replace(/^\s+|\s+$/g, "");
 	return value == "" || /^[\w.%+-]+@[\w.-]+\.[A-Za-z]{2,}$/.test(value);
-}
-
-function ew_CheckInteger(value) {
-	return /^\s*([+-]?\d+)?\s*$/.test(value);
 }
 
 function ew_CheckInteger(value) {
@@ -110,18 +106,35 @@ function ew_AddGridRow(link) {
 
 // Grid insert/save links: validate, then post the form
 function ew_SubmitForm(page, form) {
+	ew_UpdateEditors();
 	if (!page.ValidateRequired || page.ValidateForm(form))
 		form.submit();
 	return false;
 }
 
-// The rich-text editor library is not part of the site: textareas stay plain, editors never start.
+// Rich-text editors (CKEditor, loaded by the master page): each page pushes a factory that replaces its
+// textarea; they start once the page has loaded, except the grid template row's ($rowindex$).
 var ew_DHTMLEditors = [];
 
 function ew_DHTMLEditor(name, create) {
 	this.name = name;
 	this.active = false;
+	this.create = create;
 }
+
+window.addEventListener("load", function () {
+	for (var i = 0; i < ew_DHTMLEditors.length; i++)
+		if (ew_DHTMLEditors[i].name.indexOf("$rowindex$") < 0) ew_DHTMLEditors[i].create();
+});
+
+// The editors are made with autoUpdateElement false: their text goes into the textareas before a form posts
+// (a submit event, caught before the form's own onsubmit validates, or ew_SubmitForm).
+function ew_UpdateEditors() {
+	for (var i = 0; i < ew_DHTMLEditors.length; i++)
+		if (ew_DHTMLEditors[i].active) CKEDITOR.instances[ew_DHTMLEditors[i].name].updateElement();
+}
+
+document.addEventListener("submit", ew_UpdateEditors, true);
 
 function ew_ReadOnlyTextArea(id, w, h) {
 }

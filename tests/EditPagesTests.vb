@@ -52,7 +52,7 @@ Public Class EditPagesTests
     End Sub
 
     <Fact>
-    Public Sub FAQDictionaryEditRefusesEmptyQuestionAndSavesLanguageAndQuestion()
+    Public Sub FAQDictionaryEditRefusesEmptyQuestionAndSavesLanguageQuestionAndMarkedUpAnswer()
         Dim s = SignedIn()
         Const url = "/Admin/CompanyFAQDictionaryedit.aspx"
         Dim r = s.Post(url, "t", "CompanyFAQDictionary", "a_edit", "U", "x_FAQID", "1", "x_LanguageID", "1", "x_Question", "", "x_Answer", "x", "x_DictionaryID", "3", "btnAction", "Save")
@@ -60,10 +60,11 @@ Public Class EditPagesTests
         Assert.Contains("Please enter required field - Question", Site.Text(r))
         Assert.Equal("3", Selected(Site.Text(s.Get(url & "?DictionaryID=3"))))
 
-        r = s.Post(url, "t", "CompanyFAQDictionary", "a_edit", "U", "x_FAQID", "1", "x_LanguageID", "1", "x_Question", "How do I pay?", "x_Answer", "By card.", "x_DictionaryID", "3", "btnAction", "Save")
+        r = s.Post(url, "t", "CompanyFAQDictionary", "a_edit", "U", "x_FAQID", "1", "x_LanguageID", "1", "x_Question", "How do I pay?", "x_Answer", "<p>Yes, <b>48 hours</b> before.</p>", "x_DictionaryID", "3", "btnAction", "Save")
         Assert.Equal("/Admin/CompanyFAQDictionarylist.aspx", r.Headers.Location.OriginalString)
         Dim html = Site.Text(s.Get(url & "?DictionaryID=3"))
         Assert.Equal("1", Selected(html))
         Assert.Equal("How do I pay?", TextArea(html, "x_Question"))
+        Assert.Equal("<p>Yes, <b>48 hours</b> before.</p>", TextArea(html, "x_Answer"))
     End Sub
 End Class

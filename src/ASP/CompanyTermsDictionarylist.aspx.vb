@@ -859,8 +859,8 @@ Namespace ASP
                                         __w.Write(CompanyTermsDictionary_list.RowIndex)
                                         ' With autoUpdateElement false, CKEditor does not copy its
                                         ' content back into the textarea when the form submits.
-                                        ' Some other script must do that before posting, or the
-                                        ' old textarea text is sent.
+                                        ' ew_UpdateEditors in ew.js does that before posting, or the
+                                        ' old textarea text would be sent.
                                         __w.Write("_Terms', { width: 35*_width_multiplier, height: 4*_height_multiplier, autoUpdateElement: false, baseHref: 'ckeditor/'});" & vbCrLf & vbTab & "this.active = true;" & vbCrLf & "}));" & vbCrLf)
                                     End If
                                     __w.Write(vbCrLf & "-->" & vbCrLf & "</script>" & vbCrLf & "<input type=""hidden"" name=""o")

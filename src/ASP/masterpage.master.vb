@@ -36,7 +36,7 @@ Namespace ASP
                 parameterContainer.Controls(0).RenderControl(__w)
                 Return
             End If
-            __w.Write("<!DOCTYPE html>" & vbCrLf & "<html>" & vbCrLf & "<head>" & vbCrLf & "<meta http-equiv=""Content-Type"" content=""text/html; charset=utf-8""/>" & vbCrLf & "<title>Travel System Centralized</title>" & vbCrLf & "<script type=""text/javascript"" src=""../ew.js""></script>" & vbCrLf & "</head>" & vbCrLf & "<body>" & vbCrLf)
+            __w.Write("<!DOCTYPE html>" & vbCrLf & "<html>" & vbCrLf & "<head>" & vbCrLf & "<meta http-equiv=""Content-Type"" content=""text/html; charset=utf-8""/>" & vbCrLf & "<title>Travel System Centralized</title>" & vbCrLf & "<script type=""text/javascript"" src=""../ew.js""></script>" & vbCrLf & "<script type=""text/javascript"" src=""ckeditor/ckeditor.js""></script>" & vbCrLf & "</head>" & vbCrLf & "<body>" & vbCrLf)
             parameterContainer.Controls(0).RenderControl(__w)
             __w.Write(vbCrLf & "</body>" & vbCrLf & "</html>" & vbCrLf)
         End Sub
