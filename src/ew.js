@@ -102,6 +102,10 @@ function ew_AddGridRow(link) {
 	}
 	tpl.parentNode.insertBefore(row, tpl);
 	kc.value = n;
+	// Scripts copied with innerHTML do not run: run them, then start the editors they push
+	var e = ew_DHTMLEditors.length, s = row.getElementsByTagName("script");
+	for (var i = 0; i < s.length; i++) eval(s[i].text);
+	for (; e < ew_DHTMLEditors.length; e++) ew_DHTMLEditors[e].create();
 }
 
 // Grid insert/save links: validate, then post the form
