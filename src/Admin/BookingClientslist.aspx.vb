@@ -834,6 +834,7 @@ Public Class BookingClientslist
                     LoadRowValues(OldRecordset) ' Load row values
                     Return True
                 End If
+                bValidKey = False
             Else
                 OldRecordset = Nothing
             End If
