@@ -582,7 +582,7 @@ Partial Public Class CompanyTermsDictionarylist
             TotalRecs = -1
             Try
                 Dim ssqlwrk As String = CompanyTermsDictionary.SelectCountSQL
-                If ewDEBUG_ENABLED Then ew_SetDebugMsg(ssqlwrk)
+                If EW_DEBUG_ENABLED Then ew_SetDebugMsg(ssqlwrk)
                 TotalRecs = Conn.ExecuteScalar(ssqlwrk)
             Catch
                 TotalRecs = -1

@@ -14,7 +14,6 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
     ' Constants
     Public Const EW_CHARSET As String = "utf-8"
     Public Const EW_DEBUG_ENABLED As Boolean = False
-    Public Const ewDEBUG_ENABLED As Boolean = EW_DEBUG_ENABLED
     Public Const EW_SERVER_VALIDATE As Boolean = True
     Public Const EW_SESSION_MESSAGE As String = "Travel_System_Centralized_Message"
     Public Const EW_SESSION_FAILURE_MESSAGE As String = "Travel_System_Centralized_Failure_Message"
