@@ -75,7 +75,7 @@ Namespace ASP
             __w.Write(Language.Phrase("Edit"))
             __w.Write("&nbsp;")
             __w.Write(Language.Phrase("TblTypeTABLE"))
-            __w.Write(CType(Client, cTable).TableCaption)
+            __w.Write(Client.TableCaption)
             __w.Write("</p>" & vbCrLf & "</div>" & vbCrLf & "<p class=""aspnetmaker""><a href=""")
             __w.Write(Client.ReturnUrl)
             __w.Write(""">")
@@ -90,7 +90,7 @@ Namespace ASP
             __w.Write("<input type=""hidden"" name=""t"" value=""Client"" id=""t"" />" & vbCrLf & "<input type=""hidden"" name=""a_edit"" id=""a_edit"" value=""U"" />" & vbCrLf & "<table cellspacing=""0"" class=""ewGrid""><tr><td><table id=""tblClient"" class=""table table-bordered table-striped"">" & vbCrLf)
             If Client.RegisteredFromApplicationID.Visible Then ' RegisteredFromApplicationID
                 __w.Write(vbCrLf & vbTab & "<tr id=""r_RegisteredFromApplicationID""")
-                __w.Write(CType(Client, cTable).RowAttributes)
+                __w.Write(Client.RowAttributes)
                 __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
                 __w.Write(Client.RegisteredFromApplicationID.FldCaption)
                 __w.Write(Language.Phrase("FieldRequiredIndicator"))
@@ -105,7 +105,7 @@ Namespace ASP
             End If
             If Client.ClientName.Visible Then ' ClientName
                 __w.Write(vbCrLf & vbTab & "<tr id=""r_ClientName""")
-                __w.Write(CType(Client, cTable).RowAttributes)
+                __w.Write(Client.RowAttributes)
                 __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
                 __w.Write(Client.ClientName.FldCaption)
                 __w.Write(Language.Phrase("FieldRequiredIndicator"))
@@ -121,7 +121,7 @@ Namespace ASP
             End If
             If Client.ClientCityID.Visible Then ' ClientCityID
                 __w.Write(vbCrLf & vbTab & "<tr id=""r_ClientCityID""")
-                __w.Write(CType(Client, cTable).RowAttributes)
+                __w.Write(Client.RowAttributes)
                 __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
                 __w.Write(Client.ClientCityID.FldCaption)
                 __w.Write(Language.Phrase("FieldRequiredIndicator"))
@@ -136,7 +136,7 @@ Namespace ASP
             End If
             If Client.ClientMail.Visible Then ' ClientMail
                 __w.Write(vbCrLf & vbTab & "<tr id=""r_ClientMail""")
-                __w.Write(CType(Client, cTable).RowAttributes)
+                __w.Write(Client.RowAttributes)
                 __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
                 __w.Write(Client.ClientMail.FldCaption)
                 __w.Write(Language.Phrase("FieldRequiredIndicator"))
@@ -152,7 +152,7 @@ Namespace ASP
             End If
             If Client.UserID.Visible Then ' UserID
                 __w.Write(vbCrLf & vbTab & "<tr id=""r_UserID""")
-                __w.Write(CType(Client, cTable).RowAttributes)
+                __w.Write(Client.RowAttributes)
                 __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
                 __w.Write(Client.UserID.FldCaption)
                 __w.Write(Language.Phrase("FieldRequiredIndicator"))

@@ -53,7 +53,7 @@ Namespace ASP
             __w.Write(Language.Phrase("Delete"))
             __w.Write("&nbsp;")
             __w.Write(Language.Phrase("TblTypeTABLE"))
-            __w.Write(DirectCast(CompanyApplicationServices, AspNetMaker9_Travel_System_Centralized.cTable).TableCaption)
+            __w.Write(CompanyApplicationServices.TableCaption)
             __w.Write("</p>" & vbCrLf & "<p class=""aspnetmaker""><a href=""")
             __w.Write(CompanyApplicationServices.ReturnUrl)
             __w.Write(""">")
@@ -70,7 +70,7 @@ Namespace ASP
                 __w.Write(""" />" & vbCrLf)
             Next
             __w.Write(vbCrLf & "<table class=""ewGrid""><tr><td class=""ewGridContent"">" & vbCrLf & "<div class=""ewGridMiddlePanel"">" & vbCrLf & "<table cellspacing=""0"" class=""ewTable ewTableSeparate"">" & vbCrLf)
-            __w.Write(DirectCast(CompanyApplicationServices, AspNetMaker9_Travel_System_Centralized.cTable).TableCustomInnerHtml)
+            __w.Write(CompanyApplicationServices.TableCustomInnerHtml)
             __w.Write(vbCrLf & vbTab & "<thead>" & vbCrLf & vbTab & "<tr class=""ewTableHeader"">" & vbCrLf & vbTab & vbTab & "<td valign=""top"">")
             __w.Write(CompanyApplicationServices.CompanyID.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td valign=""top"">")
@@ -91,12 +91,12 @@ Namespace ASP
             CompanyApplicationServices_delete.RecCnt = 0
             While CompanyApplicationServices_delete.Recordset.Read()
                 CompanyApplicationServices_delete.RecCnt += 1
-                DirectCast(CompanyApplicationServices, AspNetMaker9_Travel_System_Centralized.cTable).ResetAttrs()
-                DirectCast(CompanyApplicationServices, AspNetMaker9_Travel_System_Centralized.cTable).RowType = 1
+                CompanyApplicationServices.ResetAttrs()
+                CompanyApplicationServices.RowType = 1
                 CompanyApplicationServices_delete.LoadRowValues(CompanyApplicationServices_delete.Recordset)
                 CompanyApplicationServices_delete.RenderRow()
                 __w.Write(vbCrLf & vbTab & "<tr")
-                __w.Write(DirectCast(CompanyApplicationServices, AspNetMaker9_Travel_System_Centralized.cTable).RowAttributes)
+                __w.Write(CompanyApplicationServices.RowAttributes)
                 __w.Write(">" & vbCrLf & vbTab & vbTab & "<td")
                 __w.Write(CompanyApplicationServices.CompanyID.CellAttributes)
                 __w.Write(">" & vbCrLf & "<div")
