@@ -295,7 +295,7 @@ Public Class BookingClientslist
             ElseIf Not BookingClients.AllowAddDeleteRow AndAlso BookingClients_list.StopRec = 0 Then
                 BookingClients_list.StopRec = BookingClients.GridAddRowCount
             End If
-            BookingClients.RowType = 6
+            BookingClients.RowType = EW_ROWTYPE_AGGREGATEINIT
             BookingClients.ResetAttrs()
             BookingClients_list.RenderRow()
             BookingClients_list.RowCnt = 0
@@ -322,7 +322,7 @@ Public Class BookingClientslist
                         ' them for display.
                         BookingClients_list.LoadRowValues(BookingClients_list.Recordset)
                     End If
-                    BookingClients.RowType = 1
+                    BookingClients.RowType = EW_ROWTYPE_VIEW
                     ew_SetAttr(BookingClients.RowAttrs, New String(,) {{"onmouseover", "ew_MouseOver(event, this);"}, {"onmouseout", "ew_MouseOut(event, this);"}, {"onclick", "ew_Click(event, this);"}})
                     BookingClients_list.RenderRow()
                     ' List options are prepared again for each row after RenderRow, so the cells

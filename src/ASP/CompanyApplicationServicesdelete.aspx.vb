@@ -92,7 +92,7 @@ Namespace ASP
             While CompanyApplicationServices_delete.Recordset.Read()
                 CompanyApplicationServices_delete.RecCnt += 1
                 CompanyApplicationServices.ResetAttrs()
-                CompanyApplicationServices.RowType = 1
+                CompanyApplicationServices.RowType = EW_ROWTYPE_VIEW
                 CompanyApplicationServices_delete.LoadRowValues(CompanyApplicationServices_delete.Recordset)
                 CompanyApplicationServices_delete.RenderRow()
                 __w.Write(vbCrLf & vbTab & "<tr")

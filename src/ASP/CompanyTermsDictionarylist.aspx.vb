@@ -472,7 +472,7 @@ Namespace ASP
                 End If
                 ' RowType 6 is set and RenderRow runs once before the data rows, after the row
                 ' attributes are cleared.
-                CompanyTermsDictionary.RowType = 6
+                CompanyTermsDictionary.RowType = EW_ROWTYPE_AGGREGATEINIT
                 CompanyTermsDictionary.ResetAttrs()
                 CompanyTermsDictionary_list.RenderRow()
                 CompanyTermsDictionary_list.RowCnt = 0
@@ -532,8 +532,8 @@ Namespace ASP
                         End If
                         ' Rows start as view rows (RowType 1). Later checks switch them to add (2)
                         ' or edit (3) depending on the current action and posted row action.
-                        CompanyTermsDictionary.RowType = 1
-                        If CompanyTermsDictionary.CurrentAction = "gridadd" Then CompanyTermsDictionary.RowType = 2
+                        CompanyTermsDictionary.RowType = EW_ROWTYPE_VIEW
+                        If CompanyTermsDictionary.CurrentAction = "gridadd" Then CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD
                         ' When an insert was cancelled, each posted row gets its typed values
                         ' back. Rows posted with k_blankrow keep their defaults.
                         If CompanyTermsDictionary.CurrentAction = "gridadd" AndAlso CompanyTermsDictionary.EventCancelled AndAlso Not ObjForm.HasValue("k_blankrow") Then CompanyTermsDictionary_list.RestoreCurrentRowFormValues(CompanyTermsDictionary_list.RowIndex)
@@ -545,21 +545,21 @@ Namespace ASP
                             ' client and is drawn as an add row. All other rows are drawn as edit
                             ' rows.
                             If CompanyTermsDictionary_list.RowAction = "insert" Then
-                                CompanyTermsDictionary.RowType = 2
+                                CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD
                             Else
-                                CompanyTermsDictionary.RowType = 3
+                                CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT
                             End If
                         End If
                         If CompanyTermsDictionary.CurrentAction = "gridedit" Then
-                            If CompanyTermsDictionary.RowType = 3 OrElse CompanyTermsDictionary.RowType = 2 Then
+                            If CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT OrElse CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD Then
                                 If CompanyTermsDictionary.EventCancelled Then CompanyTermsDictionary_list.RestoreCurrentRowFormValues(CompanyTermsDictionary_list.RowIndex)
                             End If
                         End If
-                        If CompanyTermsDictionary.RowType = 3 Then
+                        If CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT Then
                             ' EditRowCnt counts only rows rendered in edit mode.
                             CompanyTermsDictionary_list.EditRowCnt += 1
                         End If
-                        If CompanyTermsDictionary.RowType = 2 OrElse CompanyTermsDictionary.RowType = 3 Then
+                        If CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD OrElse CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT Then
                             ' Row handlers differ in whether they set this.edit before
                             ' ew_MouseOver; the edit-row class is added only when CurrentAction is
                             ' "edit".
@@ -598,7 +598,7 @@ Namespace ASP
                                 __w.Write(vbCrLf & vbTab & vbTab & "<td")
                                 __w.Write(CompanyTermsDictionary.CompanyTermsID.CellAttributes)
                                 __w.Write(">" & vbCrLf)
-                                If CompanyTermsDictionary.RowType = 2 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD Then
                                     ' While the page is shown under a master record,
                                     ' CompanyTermsID has a session value. The field is then
                                     ' displayed read-only, and its current value is posted through
@@ -662,7 +662,7 @@ Namespace ASP
                                     __w.Write(AspNetMaker9_Travel_System_Centralized.ew_HtmlEncode(CompanyTermsDictionary.CompanyTermsID.OldValue))
                                     __w.Write(""" />" & vbCrLf)
                                 End If
-                                If CompanyTermsDictionary.RowType = 3 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT Then
                                     If AspNetMaker9_Travel_System_Centralized.ew_NotEmpty(CompanyTermsDictionary.CompanyTermsID.SessionValue) Then
                                         __w.Write(vbCrLf & "<div")
                                         __w.Write(CompanyTermsDictionary.CompanyTermsID.ViewAttributes)
@@ -710,7 +710,7 @@ Namespace ASP
                                         __w.Write(vbCrLf & "</select>" & vbCrLf)
                                     End If
                                 End If
-                                If CompanyTermsDictionary.RowType = 1 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_VIEW Then
                                     __w.Write(vbCrLf & "<div")
                                     __w.Write(CompanyTermsDictionary.CompanyTermsID.ViewAttributes)
                                     __w.Write(">")
@@ -727,7 +727,7 @@ Namespace ASP
                                 ' An add row carries only the old DictionaryID. An edit row below
                                 ' posts its current DictionaryID in a hidden x-field, so the
                                 ' posted row carries its record's DictionaryID.
-                                If CompanyTermsDictionary.RowType = 2 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD Then
                                     __w.Write(vbCrLf & "<input type=""hidden"" name=""o")
                                     __w.Write(CompanyTermsDictionary_list.RowIndex)
                                     __w.Write("_DictionaryID"" id=""o")
@@ -736,7 +736,7 @@ Namespace ASP
                                     __w.Write(AspNetMaker9_Travel_System_Centralized.ew_HtmlEncode(CompanyTermsDictionary.DictionaryID.OldValue))
                                     __w.Write(""" />" & vbCrLf)
                                 End If
-                                If CompanyTermsDictionary.RowType = 3 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT Then
                                     __w.Write(vbCrLf & "<input type=""hidden"" name=""x")
                                     __w.Write(CompanyTermsDictionary_list.RowIndex)
                                     __w.Write("_DictionaryID"" id=""x")
@@ -751,7 +751,7 @@ Namespace ASP
                                 __w.Write(vbCrLf & vbTab & vbTab & "<td")
                                 __w.Write(CompanyTermsDictionary.LanguageID.CellAttributes)
                                 __w.Write(">" & vbCrLf)
-                                If CompanyTermsDictionary.RowType = 2 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD Then
                                     __w.Write(vbCrLf & "<select id=""x")
                                     __w.Write(CompanyTermsDictionary_list.RowIndex)
                                     __w.Write("_LanguageID"" name=""x")
@@ -788,7 +788,7 @@ Namespace ASP
                                     __w.Write(AspNetMaker9_Travel_System_Centralized.ew_HtmlEncode(CompanyTermsDictionary.LanguageID.OldValue))
                                     __w.Write(""" />" & vbCrLf)
                                 End If
-                                If CompanyTermsDictionary.RowType = 3 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT Then
                                     __w.Write(vbCrLf & "<select id=""x")
                                     __w.Write(CompanyTermsDictionary_list.RowIndex)
                                     __w.Write("_LanguageID"" name=""x")
@@ -819,7 +819,7 @@ Namespace ASP
                                     If emptywrk Then CompanyTermsDictionary.LanguageID.OldValue = ""
                                     __w.Write(vbCrLf & "</select>" & vbCrLf)
                                 End If
-                                If CompanyTermsDictionary.RowType = 1 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_VIEW Then
                                     __w.Write(vbCrLf & "<div")
                                     __w.Write(CompanyTermsDictionary.LanguageID.ViewAttributes)
                                     __w.Write(">")
@@ -832,7 +832,7 @@ Namespace ASP
                                 __w.Write(vbCrLf & vbTab & vbTab & "<td")
                                 __w.Write(CompanyTermsDictionary.Terms.CellAttributes)
                                 __w.Write(">" & vbCrLf)
-                                If CompanyTermsDictionary.RowType = 2 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD Then
                                     __w.Write(vbCrLf & "<textarea name=""x")
                                     __w.Write(CompanyTermsDictionary_list.RowIndex)
                                     __w.Write("_Terms"" id=""x")
@@ -873,7 +873,7 @@ Namespace ASP
                                 End If
                                 ' Edit rows use the same textarea and editor setup as add rows but
                                 ' write no o-field for Terms.
-                                If CompanyTermsDictionary.RowType = 3 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT Then
                                     __w.Write(vbCrLf & "<textarea name=""x")
                                     __w.Write(CompanyTermsDictionary_list.RowIndex)
                                     __w.Write("_Terms"" id=""x")
@@ -896,7 +896,7 @@ Namespace ASP
                                     End If
                                     __w.Write(vbCrLf & "-->" & vbCrLf & "</script>" & vbCrLf)
                                 End If
-                                If CompanyTermsDictionary.RowType = 1 Then
+                                If CompanyTermsDictionary.RowType = EW_ROWTYPE_VIEW Then
                                     __w.Write(vbCrLf & "<div")
                                     __w.Write(CompanyTermsDictionary.Terms.ViewAttributes)
                                     __w.Write(">")
@@ -932,7 +932,7 @@ Namespace ASP
                     End If
                     ' The template always renders as an add row, whether the grid is in gridadd or
                     ' gridedit.
-                    CompanyTermsDictionary.RowType = 2
+                    CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD
                     CompanyTermsDictionary_list.RenderRow()
                     CompanyTermsDictionary_list.RenderListOptions()
                     ' This runs after RenderRow and RenderListOptions, so it replaces the

@@ -376,7 +376,7 @@ Namespace ASP
                 End If
                 ' Attributes are reset and the row is rendered once with row type 6 before any
                 ' data row is loaded.
-                SiteManagement.RowType = 6
+                SiteManagement.RowType = EW_ROWTYPE_AGGREGATEINIT
                 SiteManagement.ResetAttrs()
                 SiteManagement_list.RenderRow()
                 ' RowCnt numbers rows within this page only. It restarts at 0 on each request and
@@ -407,7 +407,7 @@ Namespace ASP
                         Else
                             SiteManagement_list.LoadRowValues(SiteManagement_list.Recordset)
                         End If
-                        SiteManagement.RowType = 1
+                        SiteManagement.RowType = EW_ROWTYPE_VIEW
                         ' These handlers pair with the data-rowhighlightclass and
                         ' data-rowselectclass attributes on the table element, which name the
                         ' classes applied on hover and click.

@@ -364,7 +364,7 @@ Partial Public Class Clientedit
             End Select
 
             ' Render the record
-            Client.RowType = 3 ' Render as Edit
+            Client.RowType = EW_ROWTYPE_EDIT ' Render as Edit
             ' RowType 3 selects the edit branch of RenderRow, which builds the option lists from
             ' the lookups.
             Client.ResetAttrs()
@@ -519,7 +519,7 @@ Partial Public Class Clientedit
             '   View  Row
             ' -----------
 
-            If (Client.RowType = 1) Then ' View row
+            If (Client.RowType = EW_ROWTYPE_VIEW) Then ' View row
 
                 ' CompanyID
                 If ew_NotEmpty(Client.CompanyID.CurrentValue) Then
@@ -749,7 +749,7 @@ Partial Public Class Clientedit
                 '   Edit Row
                 ' -----------
 
-            ElseIf (Client.RowType = 3) Then ' Edit row
+            ElseIf (Client.RowType = EW_ROWTYPE_EDIT) Then ' Edit row
 
                 ' RegisteredFromApplicationID
                 Client.RegisteredFromApplicationID.EditCustomAttributes = ""
@@ -870,13 +870,13 @@ Partial Public Class Clientedit
             End If
 
             ' Set up field titles for add, edit and search rows
-            If (Client.RowType = 2) OrElse (Client.RowType = 3) OrElse (Client.RowType = 4) Then
+            If (Client.RowType = EW_ROWTYPE_ADD) OrElse (Client.RowType = EW_ROWTYPE_EDIT) OrElse (Client.RowType = EW_ROWTYPE_SEARCH) Then
                 ' Field titles are set up only for row types 2, 3 and 4.
                 Client.SetupFieldTitles()
             End If
 
             ' Call Row Rendered event
-            If Client.RowType <> 6 Then
+            If Client.RowType <> EW_ROWTYPE_AGGREGATEINIT Then
                 ' Row_Rendered is skipped only for row type 6.
                 Client.Row_Rendered()
             End If

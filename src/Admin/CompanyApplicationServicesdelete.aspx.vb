@@ -326,7 +326,7 @@ Partial Public Class CompanyApplicationServicesdelete
             ' Call Row_Rendering event
             CompanyApplicationServices.Row_Rendering()
 
-            If CompanyApplicationServices.RowType = 1 Then ' View row
+            If CompanyApplicationServices.RowType = EW_ROWTYPE_VIEW Then ' View row
 
                 ' CompanyID
                 If ew_NotEmpty(CompanyApplicationServices.CompanyID.CurrentValue) Then
@@ -407,7 +407,7 @@ Partial Public Class CompanyApplicationServicesdelete
             End If
 
             ' Call Row_Rendered event
-            If CompanyApplicationServices.RowType <> 6 Then
+            If CompanyApplicationServices.RowType <> EW_ROWTYPE_AGGREGATEINIT Then
                 CompanyApplicationServices.Row_Rendered()
             End If
         End Sub

@@ -262,7 +262,7 @@ Partial Public Class CompanyBranchDictionaryedit
             End Select
 
             ' Render the record
-            CompanyBranchDictionary.RowType = 3 ' Render as Edit
+            CompanyBranchDictionary.RowType = EW_ROWTYPE_EDIT ' Render as Edit
             CompanyBranchDictionary.ResetAttrs()
             RenderRow()
         End Sub
@@ -341,7 +341,7 @@ Partial Public Class CompanyBranchDictionaryedit
             ' Call Row_Rendering event
             CompanyBranchDictionary.Row_Rendering()
 
-            If (CompanyBranchDictionary.RowType = 3) Then ' Edit row
+            If (CompanyBranchDictionary.RowType = EW_ROWTYPE_EDIT) Then ' Edit row
 
                 ' DictionaryID (read-only)
                 CompanyBranchDictionary.DictionaryID.EditCustomAttributes = ""
@@ -368,12 +368,12 @@ Partial Public Class CompanyBranchDictionaryedit
             End If
 
             ' Set up field titles for add, edit and search rows
-            If (CompanyBranchDictionary.RowType = 2) OrElse (CompanyBranchDictionary.RowType = 3) OrElse (CompanyBranchDictionary.RowType = 4) Then
+            If (CompanyBranchDictionary.RowType = EW_ROWTYPE_ADD) OrElse (CompanyBranchDictionary.RowType = EW_ROWTYPE_EDIT) OrElse (CompanyBranchDictionary.RowType = EW_ROWTYPE_SEARCH) Then
                 CompanyBranchDictionary.SetupFieldTitles()
             End If
 
             ' Call Row Rendered event
-            If CompanyBranchDictionary.RowType <> 6 Then
+            If CompanyBranchDictionary.RowType <> EW_ROWTYPE_AGGREGATEINIT Then
                 CompanyBranchDictionary.Row_Rendered()
             End If
         End Sub

@@ -262,7 +262,7 @@ Partial Public Class CompanyFAQDictionaryedit
             End Select
 
             ' Render the record
-            CompanyFAQDictionary.RowType = 3 ' Render as Edit
+            CompanyFAQDictionary.RowType = EW_ROWTYPE_EDIT ' Render as Edit
             CompanyFAQDictionary.ResetAttrs()
             RenderRow()
         End Sub
@@ -341,7 +341,7 @@ Partial Public Class CompanyFAQDictionaryedit
             ' Call Row_Rendering event
             CompanyFAQDictionary.Row_Rendering()
 
-            If (CompanyFAQDictionary.RowType = 3) Then ' Edit row
+            If (CompanyFAQDictionary.RowType = EW_ROWTYPE_EDIT) Then ' Edit row
 
                 ' LanguageID
                 CompanyFAQDictionary.LanguageID.EditCustomAttributes = ""
@@ -363,12 +363,12 @@ Partial Public Class CompanyFAQDictionaryedit
             End If
 
             ' Set up field titles for add, edit and search rows
-            If (CompanyFAQDictionary.RowType = 2) OrElse (CompanyFAQDictionary.RowType = 3) OrElse (CompanyFAQDictionary.RowType = 4) Then
+            If (CompanyFAQDictionary.RowType = EW_ROWTYPE_ADD) OrElse (CompanyFAQDictionary.RowType = EW_ROWTYPE_EDIT) OrElse (CompanyFAQDictionary.RowType = EW_ROWTYPE_SEARCH) Then
                 CompanyFAQDictionary.SetupFieldTitles()
             End If
 
             ' Call Row Rendered event
-            If CompanyFAQDictionary.RowType <> 6 Then
+            If CompanyFAQDictionary.RowType <> EW_ROWTYPE_AGGREGATEINIT Then
                 CompanyFAQDictionary.Row_Rendered()
             End If
         End Sub
